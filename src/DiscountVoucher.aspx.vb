@@ -18,50 +18,6 @@ Imports Cylaza.Mediware.CAS.Domain
 Partial Public Class IP_DiscountVoucher
     Inherits System.Web.UI.Page
 
-    Protected WithEvents Head1 As Global.System.Web.UI.HtmlControls.HtmlHead
-    Protected WithEvents ScriptManager1 As Global.System.Web.UI.ScriptManager
-    Protected WithEvents hidDecimalCount As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-    Protected WithEvents txtreceipt As Global.System.Web.UI.WebControls.TextBox
-    Protected WithEvents cancelLBL As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-    Protected WithEvents txtdate As Global.System.Web.UI.WebControls.TextBox
-    Protected WithEvents txtdates As Global.System.Web.UI.HtmlControls.HtmlInputText
-    Protected WithEvents hdnipno As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-    Protected WithEvents hdndmcslno As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-    Protected WithEvents hdnircslno As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-    Protected WithEvents hdnirno As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-    Protected WithEvents hdnirccancel As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-    Protected WithEvents hdnreason As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-    Protected WithEvents txtpatno As Global.System.Web.UI.WebControls.TextBox
-    Protected WithEvents dptlist As Global.System.Web.UI.WebControls.DropDownList
-    Protected WithEvents txtsur As Global.System.Web.UI.WebControls.TextBox
-    Protected WithEvents txtname As Global.System.Web.UI.WebControls.TextBox
-    Protected WithEvents txtbill As Global.System.Web.UI.HtmlControls.HtmlInputText
-    Protected WithEvents billtxtBTN As Global.System.Web.UI.WebControls.Button
-    Protected WithEvents txtbillamt As Global.System.Web.UI.WebControls.TextBox
-    Protected WithEvents txtconcession As Global.System.Web.UI.WebControls.TextBox
-    Protected WithEvents txtcreditamt As Global.System.Web.UI.WebControls.TextBox
-    Protected WithEvents txtpatpay As Global.System.Web.UI.WebControls.TextBox
-    Protected WithEvents txtbalance As Global.System.Web.UI.WebControls.TextBox
-    Protected WithEvents cmbconauth As Global.System.Web.UI.WebControls.DropDownList
-    Protected WithEvents cmbconcategory As Global.System.Web.UI.WebControls.DropDownList
-    Protected WithEvents txtremarks As Global.System.Web.UI.HtmlControls.HtmlTextArea
-    Protected WithEvents checkbill As Global.System.Web.UI.WebControls.CheckBox
-    Protected WithEvents update1 As Global.System.Web.UI.UpdatePanel
-    Protected WithEvents hidbalance As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-    Protected WithEvents Hidden1 As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-    Protected WithEvents btnnew As Global.System.Web.UI.HtmlControls.HtmlInputButton
-    Protected WithEvents btnsearch As Global.System.Web.UI.WebControls.Button
-    Protected WithEvents btndelete As Global.System.Web.UI.WebControls.Button
-    Protected WithEvents dltbtn As Global.System.Web.UI.HtmlControls.HtmlInputButton
-    Protected WithEvents btnsave As Global.System.Web.UI.WebControls.Button
-    Protected WithEvents btnPrint As Global.System.Web.UI.HtmlControls.HtmlInputButton
-    Protected WithEvents btsave As Global.System.Web.UI.HtmlControls.HtmlInputButton
-    Protected WithEvents btclear As Global.System.Web.UI.WebControls.Button
-    Protected WithEvents btnClose As Global.System.Web.UI.HtmlControls.HtmlInputButton
-    Protected WithEvents updatepanel2 As Global.System.Web.UI.UpdatePanel
-    Protected WithEvents txtreason As Global.System.Web.UI.WebControls.TextBox
-    Protected WithEvents form1 As Global.System.Web.UI.HtmlControls.HtmlForm
-
     Dim IPAdmission As New IPAdmissionBLL
     Dim _genFun As New GenFunction
     Dim dt As DataTable

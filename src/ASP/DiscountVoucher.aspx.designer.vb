@@ -1,5 +1,4 @@
-Namespace ASP
-Partial Public Class ip_discountvoucher_aspx
+Partial Public Class IP_DiscountVoucher
 
     '''<summary>
     '''Head1 control.
@@ -388,4 +387,3 @@ Partial Public Class ip_discountvoucher_aspx
     '''</remarks>
     Protected WithEvents txtreason As Global.System.Web.UI.WebControls.TextBox
 End Class
-End Namespace
