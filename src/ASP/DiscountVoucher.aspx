@@ -258,7 +258,7 @@
                 value="Delete [Alt+L]" style="height: 30px; width: 100px; display: none" />
                                         <asp:Button runat="server" ID="btnsave" CssClass="NewButton" Text="Save " 
                                       Height="30px" Width="100px" Style="display: none;"/>
-                                           <input id="btnPrint" runat="server" type="button" accesskey="S" disabled="True" 
+                                           <input id="btnPrint" runat="server" type="button" accesskey="P" disabled="True" 
                                   class="NewButton" value="Print [Alt+P]" style="height: 30px; width: 100px;"/>
                                         <input id="btsave" runat="server" type="button" accesskey="S" class="NewButton" 
                                          value="Save [Alt+S]" style="height: 30px; width: 100px;"/>

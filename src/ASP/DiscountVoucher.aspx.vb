@@ -8,6 +8,7 @@ Namespace ASP
     <System.Runtime.CompilerServices.CompilerGlobalScope()>
     Partial Public Class ip_discountvoucher_aspx
         Inherits Global.IP_DiscountVoucher
+        Implements System.Web.SessionState.IRequiresSessionState
 
         Private Shared __initialized As Boolean
         Private Shared __stringResource As Object
@@ -637,7 +638,7 @@ Namespace ASP
             ' then the fields it fills, txtdates through checkbill and the hidden hdn fields, are
             ' Nothing.
             panel.ContentTemplate = New CompiledTemplateBuilder(New BuildTemplateMethod(AddressOf __BuildControl__control7))
-            CType(panel, IAttributeAccessor).SetAttribute("style", "width: 100%; height: 86%; box-sizing: border-box;")
+            TryCast(CObj(panel), IAttributeAccessor)?.SetAttribute("style", "width: 100%; height: 86%; box-sizing: border-box;")
             panel.ID = "update1"
             ' Clicking the hidden billtxtBTN from script, as checksave and billpopup do, posts
             ' back asynchronously. Both panels keep the default UpdateMode of Always, so any async
@@ -751,7 +752,7 @@ Namespace ASP
             inputButton.TemplateControl = Me
             inputButton.ID = "btnPrint"
             CType(inputButton, IAttributeAccessor).SetAttribute("type", "button")
-            CType(inputButton, IAttributeAccessor).SetAttribute("accesskey", "S")
+            CType(inputButton, IAttributeAccessor).SetAttribute("accesskey", "P")
             ' Starts disabled, so Print cannot be clicked until the attribute is removed on the
             ' server or in script.
             inputButton.Disabled = True
