@@ -41,7 +41,7 @@ start() {
   dotnet build stubs/SignIn/SignIn.vbproj -nologo -v q
   stop
   mkdir -p "$RUN"
-  nohup fastcgi-mono-server4 /applications=/:"$SITE"/ /socket=tcp:127.0.0.1:$FCGI_PORT >"$RUN/fastcgi.log" 2>&1 &
+  (cd "$RUN" && exec nohup fastcgi-mono-server4 /applications=/:"$SITE"/ /socket=tcp:127.0.0.1:$FCGI_PORT >fastcgi.log 2>&1) &
   echo $! >"$RUN/fastcgi.pid"
   sed -e "s|@RUN@|$RUN|g" -e "s|@SITE@|$SITE|g" -e "s|@PORT@|$SITE_PORT|g" -e "s|@FCGI_PORT@|$FCGI_PORT|g" \
     src/nginx.conf >"$RUN/nginx.conf"
