@@ -123,8 +123,8 @@ Partial Public Class IP_DiscountVoucher
 
                     billno = IPAdmission.getbillno(txtbill.Value, date1, dates)
                     txtremarks.InnerText = irdt.Rows(0).Item("IRC_DESC").ToString
-                    dltbtn.Style.Remove("display")
-                    btnnew.Style.Remove("display")
+                    dltbtn.Style("display") = "inline-block"
+                    btnnew.Style("display") = "inline-block"
                     If irdt.Rows(0).Item("IRC_CANCEL").ToString = "C" Then
                         cancelLBL.Style.Add("display", "block")
                         _genFun.RunScript(Me, "$('#btnPrint').attr('disabled', 'disabled');", True)
@@ -466,7 +466,7 @@ Partial Public Class IP_DiscountVoucher
         hdndmcslno.Value = ""
         hdnircslno.Value = ""
         hdnirno.Value = ""
-        btnnew.Style.Remove("display")
+        btnnew.Style("display") = "inline-block"
     End Sub
 
     Private Sub EditDelRights()

@@ -66,6 +66,7 @@ Public Class PageTests
         Save(2000, "100")
         Dim link As String = SavedVoucherLink()
         _page.Open(link)
+        Assert.Contains("display:inline-block", _page.Tag("dltbtn"))
         _page.Click("btndelete", "hdnreason", "entered twice")
         Assert.Contains("Data deleted successfully", _page.Html)
         Assert.Equal("C", Execute("SELECT irc_cancel FROM ip_receipt WHERE irc_slno = @p0::integer", _page.Value("hdnircslno")))
