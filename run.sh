@@ -64,6 +64,11 @@ stop() {
 case "${1:-}" in
   start) start ;;
   stop) stop ;;
-  test) trap stop EXIT; start; dotnet test tests/App.Tests/App.Tests.vbproj -nologo ;;
+  test)
+    install
+    dotnet build tests/App.Tests/App.Tests.vbproj -nologo -v q
+    trap stop EXIT
+    start
+    dotnet test tests/App.Tests/App.Tests.vbproj -nologo --no-build ;;
   *) echo "usage: bash run.sh start|stop|test" >&2; exit 2 ;;
 esac
