@@ -129,6 +129,14 @@ Namespace Cylaza.Mediware.CAS.Domain
             End Try
         End Function
 
+        ''' <summary>The hospital's saved discount vouchers, newest first, with their bills and patients.</summary>
+        Public Function getdiscountvouchers(ByVal hospital As String) As DataTable
+            Return SqlDataLayer.DataAccess.GetTable(
+                "SELECT r.irc_slno, r.dmc_slno, r.ir_no, r.ird_date, b.dm_no, r.pt_no, p.ptc_ptname, r.irn_discount, r.irc_cancel " &
+                "FROM ip_receipt r JOIN ip_bill b ON b.dmc_slno = r.dmc_slno JOIN patient p ON p.pt_no = r.pt_no " &
+                "WHERE r.ipc_mhcode = @p0 AND r.irn_discount <> 0 ORDER BY r.ird_date DESC, r.irc_slno DESC", hospital)
+        End Function
+
         ''' <summary>"1" once the voucher is posted to accounts, else "0".</summary>
         Public Function CheckPostingOfIP(ByVal voucherSerial As String) As String
             Dim posted As Object = SqlDataLayer.DataAccess.GetValue("SELECT irc_posted FROM ip_receipt WHERE irc_slno = @p0::integer", voucherSerial)

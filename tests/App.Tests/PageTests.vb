@@ -85,6 +85,19 @@ Public Class PageTests
     End Sub
 
     <Fact>
+    Public Sub SearchListsTheSavedVouchersWithTheLinksThatOpenThem()
+        Save(900, "90")
+        Dim link As String = SavedVoucherLink()
+        Dim receipt As String = _page.Value("hdnirno")
+        _page.Open("DiscountVoucher.aspx")
+        _page.Click("btnsearch")
+        Assert.Contains("<a href=""" & link.Replace("&", "&amp;") & """>" & receipt & "</a>", _page.Html)
+        _page.Open(link)
+        Assert.Equal(receipt, _page.Value("txtreceipt"))
+        Assert.Equal("90.00", _page.Value("txtconcession"))
+    End Sub
+
+    <Fact>
     Public Sub SaveAndDeleteFollowTheUserRights()
         Save(1000, "10")
         Dim link As String = SavedVoucherLink()
