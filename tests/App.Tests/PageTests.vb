@@ -32,6 +32,8 @@ Public Class PageTests
         Assert.Contains("<option value=""MD"">Medical Director</option>", _page.Html)
         Assert.Contains("<option value=""STAFF"">Staff</option>", _page.Html)
         Assert.False(_page.Disabled("btsave"))
+        Assert.Contains("document.getElementById(""btnsave"").click();", _page.Html)
+        Assert.Contains("document.getElementById(""btndelete"").click();", _page.Html)
     End Sub
 
     <Fact>
