@@ -20,8 +20,12 @@ Public Class PageTests
         Return _page.Click("btnsave", "cmbconauth", "MD", "cmbconcategory", "STAFF", "txtconcession", discount, "txtremarks", "Staff concession")
     End Function
 
+    Private Shared Function Link(ByVal voucherSerial As Object, ByVal billSerial As Object, ByVal receipt As Object) As String
+        Return String.Format("DiscountVoucher.aspx?ircslno={0}&dmslno={1}&rctno={2}", voucherSerial, billSerial, receipt)
+    End Function
+
     Private Function SavedVoucherLink() As String
-        Return String.Format("DiscountVoucher.aspx?ircslno={0}&dmslno={1}&rctno={2}", _page.Value("hdnircslno"), _page.Value("hdndmcslno"), _page.Value("hdnirno"))
+        Return Link(_page.Value("hdnircslno"), _page.Value("hdndmcslno"), _page.Value("hdnirno"))
     End Function
 
     <Fact>
@@ -137,7 +141,7 @@ Public Class PageTests
     <Fact>
     Public Sub RefusesToDeleteAPostedVoucher()
         Dim posted As DataRow = DataAccess.GetTable("SELECT irc_slno, dmc_slno, ir_no FROM ip_receipt WHERE irc_posted = 'Y'").Rows(0)
-        _page.Open(String.Format("DiscountVoucher.aspx?ircslno={0}&dmslno={1}&rctno={2}", posted(0), posted(1), posted(2)))
+        _page.Open(Link(posted(0), posted(1), posted(2)))
         _page.Click("btndelete", "hdnreason", "posted")
         Assert.Contains("Cannot delete this bill.FA posting had done", _page.Html)
         Assert.Equal("", Execute("SELECT irc_cancel FROM ip_receipt WHERE irc_slno = @p0", posted(0)))
