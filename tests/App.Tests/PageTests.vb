@@ -129,6 +129,7 @@ Public Class PageTests
         Assert.True(_page.Disabled("txtbill"))
         _page.Open("DiscountVoucher.aspx")
         Assert.Contains("ShowError('Warning','Patient already having a due of Rs. 1000.00  ');", LookUp("000108"))
+        Assert.Contains("ShowError('Warning','Bill not found')", _page.Click("billtxtBTN", "txtbill", "101", "txtdates", ""))
     End Sub
 
     <Fact>
