@@ -313,10 +313,10 @@ Partial Public Class IP_DiscountVoucher
         deleappentrydto.APD_DOCDATE = _date & " " & TimeOfDay.ToString("h:mm:ss tt")
         deleappentrydto.APC_TYPE = "DISCOUNT ENTRY"
         Dim value As String = dptlist.SelectedValue
-        If value = "0" Then
+        If value = "C" Then
             deleappentrydto.APC_BEFORE = "CASH " & txtconcession.Text
             deleappentrydto.APC_AFTER = "CASH" & txtconcession.Text
-        ElseIf value = "1" Then
+        ElseIf value = "R" Then
             deleappentrydto.APC_BEFORE = "CREDIT" & txtconcession.Text
             deleappentrydto.APC_AFTER = "CREDIT " & txtconcession.Text
         End If

@@ -77,6 +77,7 @@ Public Class PageTests
         Assert.Contains("Data deleted successfully", _page.Html)
         Assert.Equal("C", Execute("SELECT irc_cancel FROM ip_receipt WHERE irc_slno = @p0::integer", _page.Value("hdnircslno")))
         Assert.Equal(1L, Execute("SELECT count(*) FROM app_log WHERE apc_reason = 'entered twice' AND apc_docno = @p0", _page.Value("txtreceipt")))
+        Assert.Equal("CASH 100.00", Execute("SELECT apc_before FROM app_log WHERE apc_reason = 'entered twice' AND apc_docno = @p0", _page.Value("txtreceipt")))
         _page.Open(link)
         Assert.Contains("display:block", _page.Tag("cancelLBL").Replace(" ", ""))
     End Sub
