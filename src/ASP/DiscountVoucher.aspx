@@ -26,12 +26,12 @@
                 document.getElementById("<%=txtconcession.ClientID %>").select();
             }
 
-            if (document.getElementById("<%=cmbconauth.ClientID %>").value == "") {
+            if (document.getElementById("<%=cmbconauth.ClientID %>").value == "" || document.getElementById("<%=cmbconauth.ClientID %>").value == "0") {
                 message = "Enter Concession Authorised By"
                 result = false;
                 document.getElementById("<%=cmbconauth.ClientID %>").focus();
             }
-            if (document.getElementById("<%=cmbconcategory.ClientID %>").value == "") {
+            if (document.getElementById("<%=cmbconcategory.ClientID %>").value == "" || document.getElementById("<%=cmbconcategory.ClientID %>").value == "0") {
                 message = "Enter Concession Category"
                 result = false;
                 document.getElementById("<%=cmbconcategory.ClientID %>").focus();
