@@ -15,7 +15,7 @@ RUN=$PWD/build/run
 install() {
   local need=() p
   for p in mono-runtime libmono-system-web4.0-cil libmono-system-web-extensions4.0-cil libmono-system-data4.0-cil \
-           mono-fastcgi-server4 nginx-light libjs-jquery postgresql-15; do
+           mono-fastcgi-server4 nginx-light libjs-jquery libjs-jquery-ui libjs-jquery-ui-theme-cupertino postgresql-15; do
     dpkg -s "$p" >/dev/null 2>&1 || need+=("$p")
   done
   if [ ${#need[@]} -gt 0 ]; then
@@ -43,7 +43,7 @@ start() {
   mkdir -p "$RUN"
   (cd "$RUN" && exec nohup fastcgi-mono-server4 /applications=/:"$SITE"/ /socket=tcp:127.0.0.1:$FCGI_PORT >fastcgi.log 2>&1) &
   echo $! >"$RUN/fastcgi.pid"
-  sed -e "s|@RUN@|$RUN|g" -e "s|@SITE@|$SITE|g" -e "s|@PORT@|$SITE_PORT|g" -e "s|@FCGI_PORT@|$FCGI_PORT|g" \
+  sed -e "s|@RUN@|$RUN|g" -e "s|@SITE@|$SITE|g" -e "s|@PORT@|$SITE_PORT|g" -e "s|@FCGI_PORT@|$FCGI_PORT|g" -e "s|@STUBS@|$PWD/stubs|g" \
     src/nginx.conf >"$RUN/nginx.conf"
   nginx -c "$RUN/nginx.conf"
   local url=http://127.0.0.1:$SITE_PORT/IP/DiscountVoucher.aspx i
