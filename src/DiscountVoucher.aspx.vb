@@ -288,6 +288,9 @@ Partial Public Class IP_DiscountVoucher
         checkpost = ipadmission.CheckPostingOfIP(hdnircslno.Value.Trim)
         Dim adloginfo As ApplogDto
         Dim dele As Boolean
+        If dltbtn.Disabled Then
+            Return
+        End If
         If checkpost = "1" Then
             _genFun.RunScript(Me, "ShowError('Warning','Cannot delete this bill.FA posting had done');", False)
             Return

@@ -114,6 +114,8 @@ Public Class PageTests
             Assert.True(_page.Disabled("btsave"))
             _page.Open(link)
             Assert.True(_page.Disabled("dltbtn"))
+            _page.Click("btndelete", "hdnreason", "no rights")
+            Assert.Equal("", Execute("SELECT irc_cancel FROM ip_receipt WHERE irc_slno = @p0::integer", _page.Value("hdnircslno")))
         Finally
             Execute("UPDATE user_rights SET urc_add = true, urc_delete = true WHERE us_code = 'ADMIN'")
         End Try
