@@ -185,7 +185,8 @@ Partial Public Class IP_DiscountVoucher
     End Sub
     Protected Sub btnsave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnsave.Click
 
-        If Convert.ToDouble(txtconcession.Text) = 0 Then
+        Dim concession As Double
+        If Not Double.TryParse(txtconcession.Text, concession) OrElse concession = 0 Then
             RunScript("ShowError('Warning','Enter Discount')")
             txtconcession.Focus()
 

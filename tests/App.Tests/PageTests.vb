@@ -139,6 +139,7 @@ Public Class PageTests
     Public Sub RefusesDiscountsThatDoNotFitTheBalance()
         Assert.Contains("ShowError('Warning','Discount amount should not be greater than Balance amount')", Save(500, "600"))
         Assert.Contains("ShowError('Warning','Enter Discount')", Save(500, "0"))
+        Assert.Contains("ShowError('Warning','Enter Discount')", Save(500, ""))
         Assert.False(_page.Disabled("txtbill"))
     End Sub
 
