@@ -154,6 +154,14 @@ Partial Public Class IP_DiscountVoucher
         Dim dates As String = dptlist.SelectedValue
         Dim dcs As String = Request("dmcslno")
         If dcs <> "" Then
+            Dim dt1 As DataTable
+            dt1 = New IpDischargeBillBLL().GetSearchData(dcs)
+            If dt1.Rows.Count > 0 Then
+                txtbill.Value = dt1.Rows(0).Item("dm_no").ToString
+                txtdates.Value = Convert.ToDateTime(dt1.Rows(0).Item("dmd_date")).ToString("dd/MM/yyyy")
+                dptlist.SelectedValue = dt1.Rows(0).Item("dmc_cacr").ToString
+                dates = dptlist.SelectedValue
+            End If
             _genFun.ConvertToDate(txtdates.Value, fdate, "dd/MM/yyyy")
             Dim dt2 As DataTable
             dt2 = IPAdmission.getbillno(txtbill.Value, fdate, dates)

@@ -9,10 +9,10 @@ Namespace Cylaza.Mediware.CAS.Domain
                 "WHERE l.dmc_slno = @p0::integer AND l.trc_locktype = @p1", billSerial, lockType)
         End Function
 
-        ''' <summary>The bill with its modified flag (dmc_detmodified Y once its details were changed).</summary>
+        ''' <summary>The bill with its number, date, type and modified flag (dmc_detmodified Y once its details were changed).</summary>
         Public Function GetSearchData(ByVal billSerial As String) As DataTable
             Return SqlDataLayer.DataAccess.GetTable(
-                "SELECT dmc_slno, dm_no, dmd_date, dmc_detmodified FROM ip_bill WHERE dmc_slno = @p0::integer", billSerial)
+                "SELECT dmc_slno, dm_no, dmd_date, dmc_cacr, dmc_detmodified FROM ip_bill WHERE dmc_slno = @p0::integer", billSerial)
         End Function
 
     End Class

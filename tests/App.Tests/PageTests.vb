@@ -48,6 +48,9 @@ Public Class PageTests
         Assert.Equal("RAVI KUMAR", _page.Value("txtname"))
         Assert.Equal("4,000.00", _page.Value("txtbalance"))
         Assert.DoesNotContain("ShowError('Warning','", _page.Html)
+        _page.Open("DiscountVoucher.aspx?dmcslno=" & Execute("SELECT dmc_slno FROM ip_bill WHERE dm_no = '000102'").ToString())
+        Assert.Equal("000102", _page.Value("txtbill"))
+        Assert.Equal("P0002", _page.Value("txtpatno"))
     End Sub
 
     <Fact>
