@@ -40,7 +40,6 @@ Partial Public Class IP_DiscountVoucher
             Dim _HospDto As New HospitalDto
             Dim _hospBLL As New Domain.HospitalBLL
             Dim _criteria As New Criteria
-            Dim retVa As Decimal = 0.0
 
             _HospDto = _hospBLL.Retrieve(_criteria)(0)
             decimalCount = Convert.ToDecimal(_HospDto.HospitalDecimal)
@@ -293,7 +292,6 @@ Partial Public Class IP_DiscountVoucher
     Protected Sub btndelete_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btndelete.Click
         Dim ipadmission As New IPAdmissionBLL()
         Dim checkpost As String
-        Dim rectentry As New ReceiptEntryBLL()
         checkpost = ipadmission.CheckPostingOfIP(hdnircslno.Value.Trim)
         Dim adloginfo As ApplogDto
         Dim dele As Boolean
@@ -314,7 +312,6 @@ Partial Public Class IP_DiscountVoucher
     End Sub
 
     Function deletereceipt() As ApplogDto
-        Dim penaltyentryflag As Boolean = False
         Dim deleappentrydto As New ApplogDto
 
         deleappentrydto.APC_MODULE = "IP"
@@ -485,8 +482,6 @@ Partial Public Class IP_DiscountVoucher
         Try
             Dim _menuBLL As New Cylaza.Mediware.CAS.Domain.MenuBLL()
             Dim _userData As New DataTable()
-            Dim strQuerystring As New StringBuilder()
-            Dim uniqueid As String = ""
 
             _userData = _menuBLL.GetUserMenuData(Session("HoCode"), Session("UserCode"), Session("UserName"), "IP", "S", "")
 
