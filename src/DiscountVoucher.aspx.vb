@@ -349,7 +349,7 @@ Partial Public Class IP_DiscountVoucher
         txtbill.Value = txtbill.Value.PadLeft(6, "0"c)
         Dim finalstr As String
         Dim fdate As Date
-        Dim totcon, finaldis, balance, coll As Decimal
+        Dim totcon, balance, coll As Decimal
         Dim dt1, dt2 As DataTable
         Dim dates As String = dptlist.SelectedValue
         Dim dueamt As String = ""
@@ -420,14 +420,13 @@ Partial Public Class IP_DiscountVoucher
                     adjpaymount = Convert.ToDecimal(dt2.Rows(0).Item("DMN_NETAMT").ToString) - (Convert.ToDecimal(dt2.Rows(0).Item("dmn_recvd").ToString) + Convert.ToDecimal(dt2.Rows(0).Item("SALESTAXCHCOLL").ToString))
                     closestr = dt2.Rows(0).Item("dmc_close").ToString
 
-                    If closestr = "Y" And Convert.ToDouble(adjpaymount) = Convert.ToDouble("0") Then
+                    If closestr = "Y" And adjpaymount = 0 Then
                         RunScript("ShowError('Warning','Bill Already Paid')")
                         Return
                     End If
                 End If
 
-                finaldis = (Convert.ToDecimal(dt1.Rows(0).Item("DMN_finalPTPAYABLE").ToString)) - (Decimal.Add(Convert.ToDecimal(coll), Convert.ToDecimal(totcon)))
-                balance = finaldis
+                balance = (Convert.ToDecimal(dt1.Rows(0).Item("DMN_finalPTPAYABLE").ToString)) - (Decimal.Add(coll, totcon))
                 If balance <= 0 Then
                     RunScript("ShowError('Warning','No balance found against bill')")
                 End If
