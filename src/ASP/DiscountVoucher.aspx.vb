@@ -638,6 +638,8 @@ Namespace ASP
             ' then the fields it fills, txtdates through checkbill and the hidden hdn fields, are
             ' Nothing.
             panel.ContentTemplate = New CompiledTemplateBuilder(New BuildTemplateMethod(AddressOf __BuildControl__control7))
+            ' CObj keeps the type test for run time: Mono's UpdatePanel does not implement
+            ' IAttributeAccessor, so there the style attribute is skipped.
             TryCast(CObj(panel), IAttributeAccessor)?.SetAttribute("style", "width: 100%; height: 86%; box-sizing: border-box;")
             panel.ID = "update1"
             ' Clicking the hidden billtxtBTN from script, as checksave and billpopup do, posts
