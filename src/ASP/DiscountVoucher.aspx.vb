@@ -469,7 +469,7 @@ Namespace ASP
             ' Disabled is set as a raw attribute, so the server-side Enabled property stays True.
             ' A disabled select is left out of the post, so while the attribute stands the server
             ' keeps the selection it had from view state. The list starts with no items; checksave
-            ' treats an empty value as no choice.
+            ' treats an empty value or --Select-- (0) as no choice.
             CType(dropDown, IAttributeAccessor).SetAttribute("disabled", "disabled")
             CType(dropDown, IAttributeAccessor).SetAttribute("class", "Mandatory")
             dropDown.Width = New Unit(260.0R, UnitType.Pixel)
